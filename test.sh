@@ -1,8 +1,9 @@
 #!/bin/bash
-# Serves a copy of the site with a fresh database on a free loopback port (start.sh builds it), runs
+# Builds the site, serves a copy of it with a fresh database on a free loopback port, runs
 # the tests against it, and stops the site; exits non-zero when a test fails.
 set -e
 cd "$(dirname "$0")"
+dotnet build src/App.vbproj -nologo -v q
 WORK=$(mktemp -d)
 cp -r src "$WORK/site"
 rm -f "$WORK/site/App_Data/travel.db"

@@ -3,8 +3,6 @@
 
 function ew_Page(name) {
 	this.Name = name;
-	this.ValidateRequired = false;
-	this.ValidateForm = function(fobj) { return true; };
 }
 
 function ew_HasValue(elm) {
