@@ -16,7 +16,9 @@ Public Class Site
             request.Method = "POST"
             request.ContentType = "application/x-www-form-urlencoded"
             Dim body As Byte() = Text.Encoding.UTF8.GetBytes(form)
-            request.GetRequestStream().Write(body, 0, body.Length)
+            Using stream As IO.Stream = request.GetRequestStream()
+                stream.Write(body, 0, body.Length)
+            End Using
         End If
         Using response As HttpWebResponse = request.GetResponse(), reader As New IO.StreamReader(response.GetResponseStream())
             ContentType = response.ContentType
