@@ -4,9 +4,10 @@ Public Class ClientCompanyaddTests
     <Fact>
     Public Sub ListsTheClientsAndAddsTheChosenOne()
         Dim site As New Site()
+        Site.Sql("INSERT OR IGNORE INTO Client VALUES (5, '<b>Tom & Co</b>')")
         Dim html As String = site.Fetch("ClientCompanyadd.aspx")
         Dim options As String = String.Join(vbLf, Regex.Matches(html, "<option value=""(\d*)""[^>]*>\s*(.*?)\s*</option>").Cast(Of Match)().Select(Function(m) m.Result("$1|$2")))
-        Assert.Equal("|Please select" & vbLf & Site.Sql("SELECT ClientID || '|' || Name FROM Client ORDER BY Name"), options)
+        Assert.Equal("|Please select" & vbLf & WebUtility.HtmlEncode(Site.Sql("SELECT ClientID || '|' || Name FROM Client ORDER BY Name")), options)
         Dim before As Integer = CInt(Site.Sql("SELECT COUNT(*) FROM ClientCompany WHERE ClientID = 3"))
         html = site.Fetch("ClientCompanyadd.aspx", "a_add=A&x_ClientID=3")
         Assert.Contains("<p class=""aspnetmaker ewSuccessMessage"">Add succeeded</p>", html)
