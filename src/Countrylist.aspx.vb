@@ -605,8 +605,7 @@ Namespace ASP
                         ' previous row do not carry over.
                         Country.ResetAttrs()
                         Country.CssClass = ""
-                        If Country.CurrentAction = "gridadd" Then
-                        Else
+                        If Country.CurrentAction <> "gridadd" Then
                             Country_list.LoadRowValues(Country_list.Recordset)
                         End If
                         Country.RowType = 1
