@@ -23,10 +23,10 @@ Namespace ASP
             End If
             Dim parser As System.Web.UI.IParserAccessor = __ctrl
             parser.AddParsedSubObject(Content)
-            __ctrl.SetRenderMethodDelegate(New System.Web.UI.RenderMethod(AddressOf __Render__control1))
+            __ctrl.SetRenderMethodDelegate(New System.Web.UI.RenderMethod(AddressOf __RenderMasterPage))
         End Sub
 
-        Private Sub __Render__control1(ByVal __w As System.Web.UI.HtmlTextWriter, ByVal parameterContainer As System.Web.UI.Control)
+        Private Sub __RenderMasterPage(ByVal __w As System.Web.UI.HtmlTextWriter, ByVal parameterContainer As System.Web.UI.Control)
             Dim list As Global.Countrylist = TryCast(Me.Page, Global.Countrylist)
             If list IsNot Nothing AndAlso AspNetMaker9_Travel_System_Centralized.ew_NotEmpty(list.Country.Export) Then
                 parameterContainer.Controls(0).RenderControl(__w)
